@@ -27,15 +27,14 @@ Public Class clsFolderBrowserPlus
         End Set
     End Property
 
+    Private mySelected As String = ""
+
     ''' <summary>
     ''' The full path of the chosen file or folder.
     ''' </summary>
     Public ReadOnly Property Selected As String
         Get
-            If tvwFileSystem.SelectedNode Is Nothing Then
-                Return ""
-            End If
-            Return tvwFileSystem.SelectedNode.Tag
+            Return mySelected
         End Get
     End Property
 
@@ -110,6 +109,7 @@ Public Class clsFolderBrowserPlus
     End Sub
 
     Private Sub tvwFileSystem_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles tvwFileSystem.AfterSelect
+        mySelected = e.Node.Tag
         btnOK.Enabled = True
     End Sub
 

@@ -612,7 +612,7 @@ Public Class frmMain
         Try
             If My.Computer.FileSystem.FileExists(myZipFile) Then
                 ' ZIP-Datei löschen
-                My.Computer.FileSystem.DeleteFile(myZipFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(myZipFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
             End If
         Catch ex As Exception
         End Try
@@ -635,7 +635,7 @@ Public Class frmMain
 
             Select Case GetFSOType(SourceFileOrFolder)
                 Case FSOType.File
-                    My.Computer.FileSystem.DeleteFile(SourceFileOrFolder, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                    Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(SourceFileOrFolder, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                 Case FSOType.Folder
                     My.Computer.FileSystem.DeleteDirectory(SourceFileOrFolder, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
             End Select

@@ -132,15 +132,20 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Function
     End Class
 
+    ''' <summary>A label in link colours that raises LinkClicked when it is clicked.</summary>
     Public Class KryptonLinkLabel
-        Inherits LinkLabel
+        Inherits KryptonLabel
 
-        Public ReadOnly Property Values As ContentValues
-        Public ReadOnly Property StateCommon As PaletteLabel
+        Public Event LinkClicked As EventHandler
 
         Public Sub New()
-            Values = New ContentValues(Me)
-            StateCommon = New PaletteLabel(Me)
+            ForeColor = Color.Blue
+            Cursor = Cursors.Hand
+        End Sub
+
+        Protected Overrides Sub OnClick(ByVal e As EventArgs)
+            MyBase.OnClick(e)
+            RaiseEvent LinkClicked(Me, e)
         End Sub
     End Class
 
