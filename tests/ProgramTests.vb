@@ -18,7 +18,10 @@ Public Class ProgramTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each Program As Process In Started
-            If Not Program.HasExited Then Program.Kill()
+            If Not Program.HasExited Then
+                Program.Kill()
+                Program.WaitForExit()
+            End If
         Next
         Directory.Delete(Home, True)
     End Sub
