@@ -39,10 +39,6 @@ Public Class FormTests
         Target.GetType().GetMethod(OnMethod, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Target, {e})
     End Sub
 
-    Private Shared Sub ClickLink(ByVal Link As Control)
-        Raise(Link, "OnClick", EventArgs.Empty)
-    End Sub
-
     <Fact>
     Public Sub ControlStatus_EnablesOKOnlyForAnExistingSourceADestinationAndAValidPassword()
         With Main
@@ -134,7 +130,7 @@ Public Class FormTests
                                 .btnOK.PerformClick()
                             End With
                         End Sub)
-        ClickLink(Main.lnkInfo)
+        Raise(Main.lnkInfo, "OnClick", EventArgs.Empty)
         Assert.Equal("Info|valsaLin|Version 1.0.0.0|Copyright © valsaLin", Shown)
     End Sub
 
