@@ -26,12 +26,21 @@ Public Class ProgramTests
         Directory.Delete(Home, True)
     End Sub
 
+    ''' <summary>
+    ''' Now and then Mono under Xvfb gets no display at its start ("Could not open display", seen in
+    ''' about one start of a hundred) and ends before frmMain is made; such a start is made again.
+    ''' </summary>
     Private Function Start(ParamArray Args() As String) As Process
         Dim Info As New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "valsaLin.exe")}.Concat(Args).Select(Function(Arg) """" & Arg & """")))
         Info.UseShellExecute = False
+        Info.RedirectStandardError = True
         Info.EnvironmentVariables("HOME") = Home
         Info.EnvironmentVariables("SKYDRIVE_ROOT") = Path.GetDirectoryName(Account)
-        Started.Add(Process.Start(Info))
+        For Attempt As Integer = 1 To 3
+            Started.Add(Process.Start(Info))
+            Dim Errors As Task(Of String) = Started.Last().StandardError.ReadToEndAsync()
+            If Not Errors.Wait(3000) OrElse Not Errors.Result.Contains("Could not open display") Then Exit For
+        Next
         Return Started.Last()
     End Function
 
