@@ -24,9 +24,7 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Enum
 
     Public Enum PaletteRelativeAlign
-        Near
         Center
-        Far
     End Enum
 
     ''' <summary>Values.Text is the control's own text.</summary>
@@ -79,14 +77,9 @@ Namespace ComponentFactory.Krypton.Toolkit
             End Get
             Set(ByVal value As PaletteRelativeAlign)
                 myTextH = value
-                Select Case value
-                    Case PaletteRelativeAlign.Center
-                        myOwner.TextAlign = ContentAlignment.MiddleCenter
-                    Case PaletteRelativeAlign.Far
-                        myOwner.TextAlign = ContentAlignment.MiddleRight
-                    Case Else
-                        myOwner.TextAlign = ContentAlignment.MiddleLeft
-                End Select
+                If value = PaletteRelativeAlign.Center Then
+                    myOwner.TextAlign = ContentAlignment.MiddleCenter
+                End If
             End Set
         End Property
 
