@@ -504,9 +504,9 @@ Public Class frmMain
             ShowStatus("Anmeldung erfolgreich", ToolTipIcon.Info)
             Me.Text = AppTitle & " (angemeldet)"
 
-        Catch ex As HgCo.WindowsLive.SkyDrive.LogOnFailedException
-            ' Only a failed logon becomes a Nothing result with its message kept. Other exceptions
-            ' reach the caller.
+        Catch ex As Exception
+            ' A failed logon, like a network or any other error, becomes a Nothing result with its
+            ' message kept.
             mySDErrorMessage = ex.Message
             mySkyDrive = Nothing
         Finally

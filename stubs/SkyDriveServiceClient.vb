@@ -2,7 +2,8 @@
 ' service that can't be reached. It keeps the online storage in a folder on this machine: the folder
 ' named by the environment variable SKYDRIVE_ROOT, else "SkyDrive" in the user's temp folder. An
 ' account is a sub folder named after the Live ID, its sub folders are the root web folders and the
-' files in them the web files. Sign-in is not rebuilt: the password is not checked.
+' files in them the web files. Sign-in is not rebuilt: the password is not checked. A missing storage
+' folder stands for a service that can't be reached.
 
 Namespace HgCo.WindowsLive.SkyDrive
 
@@ -73,6 +74,9 @@ Namespace HgCo.WindowsLive.SkyDrive
             Dim Root As String = Environment.GetEnvironmentVariable("SKYDRIVE_ROOT")
             If String.IsNullOrEmpty(Root) Then
                 Root = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "SkyDrive")
+            End If
+            If Not Directory.Exists(Root) Then
+                Throw New System.Net.WebException("The SkyDrive service can't be reached.")
             End If
             If String.IsNullOrEmpty(Login) Then
                 Throw New LogOnFailedException("Logon failed: no Windows Live ID was given.")

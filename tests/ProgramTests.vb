@@ -183,6 +183,14 @@ Public Class ProgramTests
         Xdo(FocusWindow, "key Return", FocusSettings, "key Escape")
         Xdo(Click("OK"), FocusSettings, "type niemand", "key Tab", "type geheim", "key Return")
         Xdo(FocusWindow, "key Return")
+
+        ' A service that can't be reached shows its error too, and the temporary zip is removed.
+        Dim SkyDrive As String = Path.GetDirectoryName(Account)
+        Directory.Move(SkyDrive, SkyDrive & "-weg")
+        Xdo(Click("Quelldatei/-ordner vor Upload &komprimieren"), Click("OK"), FocusWindow, "key Return")
+        Directory.Move(SkyDrive & "-weg", SkyDrive)
+        Assert.False(File.Exists(Path.Combine(Path.GetTempPath(), "nie.txt.zip")))
+        Assert.False(Program.HasExited)
         Assert.Equal(1, Cancelled(Program))
         Assert.Empty(Directory.GetFileSystemEntries(Account))
     End Sub
