@@ -455,7 +455,7 @@ Public Class frmMain
             .WindowStyle = ProcessWindowStyle.Hidden
         End With
 
-        Dim p As Process
+        Dim p As Process = Nothing
 
         Me.Cursor = Cursors.WaitCursor
         ShowStatus("Komprimierung...", ToolTipIcon.Info)
@@ -463,8 +463,9 @@ Public Class frmMain
             p = Process.Start(ProcessInfo)
             p.WaitForExit()
             ' A 7-Zip exit code of 1 means warnings only and is accepted. Any higher code, or a
-            ' missing archive, returns an empty path to signal failure.
+            ' missing archive, removes a partial archive and returns an empty path to signal failure.
             If p.ExitCode > 1 Or Not My.Computer.FileSystem.FileExists(DestinationFileName) Then
+                System.IO.File.Delete(DestinationFileName)
                 DestinationFileName = ""
             Else
                 ShowStatus("Komprimierung durchgeführt", ToolTipIcon.Info)
@@ -473,6 +474,7 @@ Public Class frmMain
         Catch ex As Exception
             DestinationFileName = ""
         Finally
+            If p IsNot Nothing Then p.Dispose()
             Me.Cursor = Cursors.Default
         End Try
 
@@ -587,6 +589,7 @@ Public Class frmMain
 
         Catch ex As HgCo.WindowsLive.SkyDrive.OperationFailedException
             mySDErrorMessage = ex.Message
+            ShowStatus(ex.Message, ToolTipIcon.Warning)
         Finally
             Me.Cursor = Cursors.Default
         End Try
