@@ -127,11 +127,11 @@ Public Class frmMain
 
 #Region "UI-Steuerelemente"
 
-    Private Sub cmbSourceFile_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbSourceFileOrFolder.TextChanged
+    Private Sub cmbSourceFileOrFolder_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbSourceFileOrFolder.TextChanged
         ControlStatus()
     End Sub
 
-    Private Sub btnSourceFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSourceFileOrFolder.Click
+    Private Sub btnSourceFileOrFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSourceFileOrFolder.Click
 
         Dim fbpFolderBrowser As New clsFolderBrowserPlus
 
@@ -598,7 +598,7 @@ Public Class frmMain
 
     End Function
 
-    Private Sub srvSkyDrive_UploadWebFileProgressChanged(ByVal sender As Object, ByVal e As HgCo.WindowsLive.SkyDrive.UploadWebFileProgressChangedEventArgs) Handles mySkyDrive.UploadWebFileProgressChanged
+    Private Sub mySkyDrive_UploadWebFileProgressChanged(ByVal sender As Object, ByVal e As HgCo.WindowsLive.SkyDrive.UploadWebFileProgressChangedEventArgs) Handles mySkyDrive.UploadWebFileProgressChanged
         ' While hidden, each progress step shows a one-second balloon instead of updating the bar.
         If Me.Visible Then
             pgbTotal.Value = e.ProgressPercentage
