@@ -486,21 +486,20 @@ Public Class frmMain
     End Sub
 
     Private Function SDGetNewSession() As HgCo.WindowsLive.SkyDrive.SkyDriveServiceClient
-        ' This local shadows the field, so no events are hooked until the caller assigns the
-        ' result to mySkyDrive.
-        Dim mySkyDrive As HgCo.WindowsLive.SkyDrive.SkyDriveServiceClient = Nothing
+        ' No events are hooked until the caller assigns the result to mySkyDrive.
+        Dim NewSession As HgCo.WindowsLive.SkyDrive.SkyDriveServiceClient = Nothing
         Dim Login As String
-        Dim PassWord As String
+        Dim Password As String
 
         Login = My.Settings.txtLiveID
-        PassWord = My.Settings.txtLivePassword
+        Password = My.Settings.txtLivePassword
 
         Me.Cursor = Cursors.WaitCursor
         ShowStatus("Anmeldung...", ToolTipIcon.Info)
         Try
-            mySkyDrive = New HgCo.WindowsLive.SkyDrive.SkyDriveServiceClient
-            With mySkyDrive
-                .LogOn(Login, PassWord)
+            NewSession = New HgCo.WindowsLive.SkyDrive.SkyDriveServiceClient
+            With NewSession
+                .LogOn(Login, Password)
                 .Timeout = -1
             End With
             ShowStatus("Anmeldung erfolgreich", ToolTipIcon.Info)
@@ -510,12 +509,12 @@ Public Class frmMain
             ' A failed logon, like a network or any other error, becomes a Nothing result with its
             ' message kept.
             mySDErrorMessage = ex.Message
-            mySkyDrive = Nothing
+            NewSession = Nothing
         Finally
             Me.Cursor = Cursors.Default
         End Try
 
-        Return mySkyDrive
+        Return NewSession
 
     End Function
 
