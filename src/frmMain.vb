@@ -90,17 +90,13 @@ Public Class frmMain
                     Case "/d"
                         chkDeleteSourceFile.Checked = True
                     Case Else
-
-                        With Me
-
-                            If sArg.ToLower.StartsWith("/p:") Then
-                                txtZipPassword.Text = sArg.Substring(3)
-                            ElseIf cmbSourceFileOrFolder.Text = "" Then
-                                cmbSourceFileOrFolder.Text = sArg
-                            Else
-                                cmbSDFolder.Text = sArg
-                            End If
-                        End With
+                        If sArg.ToLower.StartsWith("/p:") Then
+                            txtZipPassword.Text = sArg.Substring(3)
+                        ElseIf cmbSourceFileOrFolder.Text = "" Then
+                            cmbSourceFileOrFolder.Text = sArg
+                        Else
+                            cmbSDFolder.Text = sArg
+                        End If
 
                 End Select
 
@@ -279,7 +275,7 @@ Public Class frmMain
         ' uploaded.
         FileSize = My.Computer.FileSystem.GetFileInfo(mySourceFileOrFolder).Length
         If FileSize > mySDFileSizeLimit Then
-            ShowErrorMessage("Die Größe der Quelldatei überschreitet das SkyDrive-Limit von " & CType(Bytes2MBytes(mySDFileSizeLimit), String) & " MB.")
+            ShowErrorMessage("Die Größe der Quelldatei überschreitet das SkyDrive-Limit von " & Bytes2MBytes(mySDFileSizeLimit) & " MB.")
             CleanZipFile()
             Me.Show()
             CMBSelect(Me.cmbSourceFileOrFolder)
@@ -739,9 +735,7 @@ Public Class frmMain
             ' password. In batch mode this also decides whether the upload starts.
             .btnOK.Enabled = (Not myUploadRunning) AndAlso (LocalFSOType <> FSOType.NotFound) AndAlso .cmbSDFolder.Text > "" AndAlso PasswordOK
 
-            If myUploadRunning Then
-
-            Else
+            If Not myUploadRunning Then
                 .pgbTotal.Value = 0
                 .lblTotal.Text = "0 %"
 
